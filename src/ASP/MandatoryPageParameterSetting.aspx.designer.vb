@@ -430,7 +430,7 @@ Public Class emr_mandatorypageparametersetting_aspx
         Dim ctrl As New ImageButton()
         ctrl.TemplateControl = Me
         ctrl.ApplyStyleSheetSkin(Me)
-        ctrl.ImageUrl = "../Img/Clear.png"
+        ctrl.ImageUrl = "../img/Clear.png"
         CType(ctrl, IAttributeAccessor).SetAttribute("class", "NewButton")
         ctrl.CommandName = "DelSetup"
         CType(ctrl, IAttributeAccessor).SetAttribute("Style", "margin-top: 1px; padding: 1px;")
