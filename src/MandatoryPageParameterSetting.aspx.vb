@@ -57,7 +57,7 @@ Partial Class EMR_MandatoryPageParameterSetting
     ''' <summary>
     ''' On failure this logs and returns an empty table instead of throwing.
     ''' </summary>
-    Private Function GetSubMenuList(ByVal _Module As String) As DataTable
+    Private Shared Function GetSubMenuList(ByVal _Module As String) As DataTable
         Try
             Dim BLLMain As New MandatoryPageParameterSettingBLL
             Dim dtFillSubMenu As New DataTable
@@ -73,7 +73,7 @@ Partial Class EMR_MandatoryPageParameterSetting
     ''' <summary>
     ''' On failure this logs and returns an empty table instead of throwing.
     ''' </summary>
-    Private Function GetWebMenuList(ByVal _Module As String, ByVal _SubMenuId As String) As DataTable
+    Private Shared Function GetWebMenuList(ByVal _Module As String, ByVal _SubMenuId As String) As DataTable
         Try
             Dim BLLMain As New MandatoryPageParameterSettingBLL
             Dim dtFillSubMenu As New DataTable
@@ -83,6 +83,58 @@ Partial Class EMR_MandatoryPageParameterSetting
             Dim objGen = New GenFunction()
             objGen.AddToLogFile("Method : " + MethodBase.GetCurrentMethod().Name + " , Exception: " + ex.Message + " Exception Path : " + HttpContext.Current.Request.RawUrl, ex, "", "")
             Return New DataTable
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' The rows of a list for the page's script, each a dictionary of column name and text.
+    ''' </summary>
+    Private Shared Function ListRows(ByVal dtList As DataTable) As List(Of Dictionary(Of String, String))
+        Dim lstRows As New List(Of Dictionary(Of String, String))
+        For Each dr As DataRow In dtList.Rows
+            Dim dicRow As New Dictionary(Of String, String)
+            For Each dc As DataColumn In dtList.Columns
+                dicRow(dc.ColumnName) = Convert.ToString(dr(dc))
+            Next
+            lstRows.Add(dicRow)
+        Next
+        Return lstRows
+    End Function
+
+    <WebMethod()> _
+    Public Shared Function SubMenuList(ByVal ModuleId As String) As List(Of Dictionary(Of String, String))
+        Return ListRows(GetSubMenuList(ModuleId))
+    End Function
+
+    <WebMethod()> _
+    Public Shared Function WebMenuList(ByVal ModuleId As String, ByVal SubMenuId As String) As List(Of Dictionary(Of String, String))
+        Return ListRows(GetWebMenuList(ModuleId, SubMenuId))
+    End Function
+
+    ''' <summary>
+    ''' On failure this logs and returns an empty list, as the sub menu and page lists do.
+    ''' </summary>
+    <WebMethod()> _
+    Public Shared Function DepartmentList(ByVal Filter As String) As List(Of Dictionary(Of String, String))
+        Try
+            Dim BLLMain As New MandatoryPageParameterSettingBLL
+            Return ListRows(BLLMain.GetDepartmentList(Filter))
+        Catch ex As Exception
+            Dim objGen = New GenFunction()
+            objGen.AddToLogFile("Method : " + MethodBase.GetCurrentMethod().Name + " , Exception: " + ex.Message + " Exception Path : " + HttpContext.Current.Request.RawUrl, ex, "", "")
+            Return New List(Of Dictionary(Of String, String))
+        End Try
+    End Function
+
+    <WebMethod()> _
+    Public Shared Function CheckListPageList(ByVal Filter As String) As List(Of Dictionary(Of String, String))
+        Try
+            Dim BLLMain As New MandatoryPageParameterSettingBLL
+            Return ListRows(BLLMain.GetCheckListPageList(Filter))
+        Catch ex As Exception
+            Dim objGen = New GenFunction()
+            objGen.AddToLogFile("Method : " + MethodBase.GetCurrentMethod().Name + " , Exception: " + ex.Message + " Exception Path : " + HttpContext.Current.Request.RawUrl, ex, "", "")
+            Return New List(Of Dictionary(Of String, String))
         End Try
     End Function
 

@@ -118,4 +118,16 @@ Public Class PageTests
         Assert.True(CallPageMethod("ChangeStatus", New With {.DdnSlno = drSet("ddnSlno").ToString(), .PresState = "N"}))
         Assert.Equal("Y", BLLMain.GetListOfPageSetAsMandatory("WI-DIS", "CAR").Rows(0)("MandatoryStatus"))
     End Sub
+
+    <Fact>
+    Public Sub ListsGiveTheEntriesToChooseFrom()
+        Dim Names = Function(sMethod As String, args As Object, sColumn As String) CType(CallPageMethod(sMethod, args), IEnumerable).Cast(Of Dictionary(Of String, Object))().Select(Function(r) r(sColumn).ToString())
+        Assert.Equal({"Consultation", "Orders"}, Names("SubMenuList", New With {.ModuleId = "WE"}, "SubMenuName"))
+        Assert.Equal({"1", "2", "3"}, Names("WebMenuList", New With {.ModuleId = "WE", .SubMenuId = "1"}, "WebMenuId"))
+        Assert.Equal({"WE-CASE", "WE-PRESC", ""}, Names("WebMenuList", New With {.ModuleId = "WE", .SubMenuId = "1"}, "MenuUniqueId"))
+        Assert.Empty(Names("WebMenuList", New With {.ModuleId = "WI", .SubMenuId = "1"}, "WebMenuId"))
+        Assert.Equal({"ORT"}, Names("DepartmentList", New With {.Filter = "orth"}, "DeptCode"))
+        Assert.Equal(4, Names("DepartmentList", New With {.Filter = ""}, "DeptCode").Count())
+        Assert.Equal({"CK02"}, Names("CheckListPageList", New With {.Filter = "Pain"}, "CkCode"))
+    End Sub
 End Class

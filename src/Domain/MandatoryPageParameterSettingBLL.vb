@@ -29,6 +29,22 @@ Namespace Cylaza.Sysatro.CAS.Domain
         End Function
 
         ''' <summary>
+        ''' The departments whose names start with the filter; "" is all.
+        ''' </summary>
+        Public Function GetDepartmentList(ByVal sFilter As String) As DataTable
+            Return GetTable("SELECT dept_code AS ""DeptCode"", dept_name AS ""DeptName"" FROM department " &
+                            "WHERE starts_with(lower(dept_name), lower(@p0)) ORDER BY dept_name", sFilter)
+        End Function
+
+        ''' <summary>
+        ''' The check-list pages whose names start with the filter; "" is all.
+        ''' </summary>
+        Public Function GetCheckListPageList(ByVal sFilter As String) As DataTable
+            Return GetTable("SELECT ck_code AS ""CkCode"", ck_name AS ""CkName"" FROM check_list_page " &
+                            "WHERE starts_with(lower(ck_name), lower(@p0)) ORDER BY ck_name", sFilter)
+        End Function
+
+        ''' <summary>
         ''' The pages of a sub menu of the module; a filter keeps the labels that start with it.
         ''' </summary>
         Public Function GetWebMenuList(ByVal sModule As String, ByVal subMenuId As String, ByVal sFilter As String) As DataTable
