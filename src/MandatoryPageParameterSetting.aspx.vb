@@ -39,7 +39,6 @@ Partial Class EMR_MandatoryPageParameterSetting
                 rptDeptMandatoryPageSetList.DataBind()
             Else
                 Dim BLLMain As New MandatoryPageParameterSettingBLL
-                dtMenuList = New DataTable
                 dtMenuList = BLLMain.GetMandatoryPageListByDept(_deptCode)
                 rptDeptMandatoryPageSetList.DataSource = dtMenuList
                 rptDeptMandatoryPageSetList.DataBind()
@@ -60,9 +59,7 @@ Partial Class EMR_MandatoryPageParameterSetting
     Private Shared Function GetSubMenuList(ByVal _Module As String) As DataTable
         Try
             Dim BLLMain As New MandatoryPageParameterSettingBLL
-            Dim dtFillSubMenu As New DataTable
-            dtFillSubMenu = BLLMain.GetSubMenuList(_Module, "")
-            Return dtFillSubMenu
+            Return BLLMain.GetSubMenuList(_Module, "")
         Catch ex As Exception
             Dim objGen = New GenFunction()
             objGen.AddToLogFile("Method : " + MethodBase.GetCurrentMethod().Name + " , Exception: " + ex.Message + " Exception Path : " + HttpContext.Current.Request.RawUrl, ex, "", "")
@@ -76,9 +73,7 @@ Partial Class EMR_MandatoryPageParameterSetting
     Private Shared Function GetWebMenuList(ByVal _Module As String, ByVal _SubMenuId As String) As DataTable
         Try
             Dim BLLMain As New MandatoryPageParameterSettingBLL
-            Dim dtFillSubMenu As New DataTable
-            dtFillSubMenu = BLLMain.GetWebMenuList(_Module, _SubMenuId, "")
-            Return dtFillSubMenu
+            Return BLLMain.GetWebMenuList(_Module, _SubMenuId, "")
         Catch ex As Exception
             Dim objGen = New GenFunction()
             objGen.AddToLogFile("Method : " + MethodBase.GetCurrentMethod().Name + " , Exception: " + ex.Message + " Exception Path : " + HttpContext.Current.Request.RawUrl, ex, "", "")
@@ -281,9 +276,8 @@ Partial Class EMR_MandatoryPageParameterSetting
     <WebMethod()> _
     Public Shared Function MandatorySetPageList(ByVal MenuId As String, ByVal DeptId As String) As String
         Try
-            Dim dtMandSetPageList As New DataTable
             Dim BLLMain As New MandatoryPageParameterSettingBLL
-            dtMandSetPageList = BLLMain.GetListOfPageSetAsMandatory(MenuId, DeptId)
+            Dim dtMandSetPageList As DataTable = BLLMain.GetListOfPageSetAsMandatory(MenuId, DeptId)
 
             ' With no rows, a placeholder table is returned. It has no id tblMandatoryPagesList
             ' and no datatable class.
@@ -395,8 +389,7 @@ Partial Class EMR_MandatoryPageParameterSetting
     ''' </summary>
     Protected Sub rptDeptMandatoryPageSetList_ItemCommand(ByVal source As Object, ByVal e As RepeaterCommandEventArgs) Handles rptDeptMandatoryPageSetList.ItemCommand
         Try
-            Dim cName As String = e.CommandName
-            Select Case cName
+            Select Case e.CommandName
                 Case "DelSetup"
                     Dim StrDelDeclarationSetup As String = "Delete mandatory parameter set for "
                     With Me.rptDeptMandatoryPageSetList
