@@ -301,8 +301,7 @@ Partial Class EMR_MandatoryPageParameterSetting
                 For Each dr As DataRow In dtMandSetPageList.Rows
                     ' The row carries its key (data-ddnslno) and current status as encoded
                     ' attributes for the client side; ChangeStatus takes exactly these two values.
-                    TableCode &= "<tr data-mansetpage='" & HttpUtility.HtmlAttributeEncode(Convert.ToString(dr("PageWebMenuUniqueIdMandSet"))) & "' data-deptid='" & HttpUtility.HtmlAttributeEncode(Convert.ToString(dr("DeptCode"))) & "' data-status='" & HttpUtility.HtmlAttributeEncode(Convert.ToString(dr("MandatoryStatus"))) & "' data-ddnslno='" & HttpUtility.HtmlAttributeEncode(Convert.ToString(dr("ddnSlno"))) & "' " & _
-                                 "data-status='" & HttpUtility.HtmlAttributeEncode(Convert.ToString(dr("MandatoryStatus"))) & "'>"
+                    TableCode &= "<tr data-mansetpage='" & HttpUtility.HtmlAttributeEncode(Convert.ToString(dr("PageWebMenuUniqueIdMandSet"))) & "' data-deptid='" & HttpUtility.HtmlAttributeEncode(Convert.ToString(dr("DeptCode"))) & "' data-status='" & HttpUtility.HtmlAttributeEncode(Convert.ToString(dr("MandatoryStatus"))) & "' data-ddnslno='" & HttpUtility.HtmlAttributeEncode(Convert.ToString(dr("ddnSlno"))) & "'>"
                     TableCode &= "<td style='widtd: 5px'>"
                     ' The serial number starts at 1.
                     TableCode &= i
